@@ -1,0 +1,70 @@
+Option Explicit On
+
+Imports System.Data.SqlClient
+Imports PanelTactil.PTactil
+Imports Utilidades.Cadenas
+Imports Utilidades.FuncionesGenerales
+Imports ConfRegional.Values
+Imports ListasPrecios
+Imports Helpers
+
+Partial Public Class frm_ProdConDescuento
+    Inherits System.Windows.Forms.Form
+
+    Private Sub LoadSelectedPromotions(sender As System.Object, e As System.EventArgs)
+        ' Clearing first keeps repeated calls from stacking duplicate rows.
+        gridSeleccionados.Rows.Clear()
+        For Each fila As DataGridViewRow In gridPromosDescuentos.Rows
+            ' Only rows flagged in column 6 are copied, so column 4 of the selection always
+            ' receives True.
+            If fila.Cells(6).Value = True Then
+                ' Any one of these codes is enough to switch on the per-row id check.
+                If AppContext.AllowedCodes.Contains("Agregar Productos a una Promocion") Or AppContext.AllowedCodes.Contains("Modificar Productos en una Promocion") Or AppContext.AllowedCodes.Contains("Productos en Promociones") Or AppContext.AllowedCodes.Contains("Promociones") Or AppContext.AllowedCodes.Contains("Modificar Productos en una Promocion") Then
+                    ' A column 11 value that cannot convert to Long throws here and ends the loop
+                    ' early.
+                    If AppContext.IsAllowedId(CType(fila.Cells(11).Value, Long)) Then
+                        gridSeleccionados.Rows.Add()
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(2).Value = fila.Cells(4).Value
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(3).Value = fila.Cells(5).Value
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(4).Value = fila.Cells(6).Value
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(5).Value = fila.Cells(11).Value
+                        ' Only rows whose id passes the check carry column 0 into column 6; the
+                        ' other branches leave that cell empty.
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(6).Value = fila.Cells(0).Value
+                    Else
+                        gridSeleccionados.Rows.Add()
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(2).Value = fila.Cells(4).Value
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(3).Value = fila.Cells(5).Value
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(4).Value = fila.Cells(6).Value
+                        gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(5).Value = fila.Cells(11).Value
+                    End If
+                Else
+                    gridSeleccionados.Rows.Add()
+                    gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(2).Value = fila.Cells(4).Value
+                    gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(3).Value = fila.Cells(5).Value
+                    gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(4).Value = fila.Cells(6).Value
+                    gridSeleccionados.Rows(gridSeleccionados.Rows.Count - 1).Cells(5).Value = fila.Cells(11).Value
+                End If
+            End If
+
+        Next
+
+        frModificar.Visible = 0
+        frModificar.Top = Label12.Top
+        ' Centres the panel in frHijo, e.g. width 800 and panel 300 give Left 250.
+        frModificar.Left = frHijo.Width / 2 - frModificar.Width / 2
+        fr_botones.Visible = 0
+        txtDescuentoMod.Text = ""
+        dtpDesdeMod.Value = Date.Now
+        ' Both pickers keep the current time of day, so the range ends exactly 30 days from now.
+        dtpHastaMod.Value = Date.Now.AddDays(30)
+        txtDescuentoMod.Focus()
+    End Sub
+
+    Private Sub HideModifyPanel(sender As Object, e As EventArgs)
+        frModificar.Visible = 0
+        fr_botones.Visible = 1
+    End Sub
+
+
+End Class
