@@ -113,12 +113,12 @@ Partial Public Class FrmAltaPromoRegalo
         Tamaños()
         ' The settings key joins the assembly name, resource string 146 and the full type name, so
         ' colour settings are looked up per form class.
-        Helpers.AppContext.color = New Colorear(Helpers.AppContext.cn, Helpers.AppContext.tag, Helpers.AppContext.usuario, Helpers.StringConcat3.Concat(Reflection.Assembly.GetExecutingAssembly.GetName().Name, Helpers.ResourceStrings.GetString(146), Me.GetType.ToString))
-        Helpers.AppContext.color.ColorearFormulario(Me)
-        Helpers.AppContext.cambiarTamaño.ObtenerDimensiones(anc_ventana, alt_ventana)
+        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.tag, Helpers.AppContext.usuario, Helpers.StringConcat3.Concat(Reflection.Assembly.GetExecutingAssembly.GetName().Name, Helpers.ResourceStrings.GetString(146), Me.GetType.ToString))
+        Helpers.AppContext.Colorear.ColorearFormulario(Me)
+        Helpers.AppContext.cambiarTamañoForm.ObtenerDimensiones(anc_ventana, alt_ventana)
         ' The final argument is true whenever feature limit 3136 is non-zero. The form's current
         ' Width and Height are passed alongside the stored dimensions.
-        Helpers.AppContext.cambiarTamaño.CambiarTamaño(Me, Width, Height, anc_ventana, alt_ventana, Helpers.FeatureFlags.GetLimit(3136) <> 0)
+        Helpers.AppContext.cambiarTamañoForm.CambiarTamaño(Me, Width, Height, anc_ventana, alt_ventana, Helpers.FeatureFlags.GetLimit(3136) <> 0)
         ' Overwrites whatever ObtenerDimensiones supplied, so from here on these fields hold the
         ' form's size after scaling.
         anc_ventana = Width
@@ -130,9 +130,9 @@ Partial Public Class FrmAltaPromoRegalo
         ' Translation is skipped when the current language matches resource 149, so the form keeps
         ' its built-in text. Any other language creates a new shared Idiomas, replacing the one on
         ' AppContext, before translating.
-        If Helpers.AppContext.idiomaActual <> Helpers.ResourceStrings.GetString(149) Then
-            Helpers.AppContext.idioma = New Idiomas
-            Helpers.AppContext.idioma.TraducirFormulario(Helpers.AppContext.cn, Me)
+        If Helpers.AppContext.Idioma <> Helpers.ResourceStrings.GetString(149) Then
+            Helpers.AppContext.Traductor = New Idiomas
+            Helpers.AppContext.Traductor.TraducirFormulario(Helpers.AppContext.Conexion, Me)
         End If
     End Sub
 

@@ -119,9 +119,9 @@ Partial Public Class FrmAltaServPromoRegalo
         Helpers.AppContext.Colorear.ColorearFormulario(Me)
         ' The fields hold whatever ObtenerDimensiones leaves in them, and they are passed straight
         ' to the resize call below.
-        Helpers.AppContext.PanelTactil.ObtenerDimensiones(globalWidth, globalHeight)
+        Helpers.AppContext.cambiarTamañoForm.ObtenerDimensiones(globalWidth, globalHeight)
         ' The last argument is True only when feature limit 8372 is non-zero.
-        Helpers.AppContext.PanelTactil.CambiarTamaño(Me, Me.Width, Me.Height, globalWidth, globalHeight, Helpers.FeatureFlags.GetLimit(8372) <> 0)
+        Helpers.AppContext.cambiarTamañoForm.CambiarTamaño(Me, Me.Width, Me.Height, globalWidth, globalHeight, Helpers.FeatureFlags.GetLimit(8372) <> 0)
         ' After resizing, both fields are overwritten with the form's own resulting size. Any
         ' later reader sees the window's dimensions, not the values fetched above.
         globalWidth = Me.Width

@@ -98,13 +98,13 @@ Partial Public Class frmAltaServPromoDescuento
         ' The colour setup is built for the current user, with a key made of the assembly
         ' name, resource string 146 and this form's full type name. Renaming the namespace or
         ' the class changes the key.
-        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.cn, Helpers.AppContext.configuracion, Helpers.AppContext.IdUsuario, nombre & Helpers.ResourceStrings.GetString(146) & Me.GetType.ToString)
+        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.configuracion, Helpers.AppContext.Usuario, nombre & Helpers.ResourceStrings.GetString(146) & Me.GetType.ToString)
         Helpers.AppContext.Colorear.ColorearFormulario(Me)
         ' Whatever iAnchoForm and iAltoForm hold after this call is passed to CambiarTamaño as
         ' the target size.
-        Helpers.AppContext.miTamaño.ObtenerDimensiones(iAnchoForm, iAltoForm)
+        Helpers.AppContext.cambiarTamañoForm.ObtenerDimensiones(iAnchoForm, iAltoForm)
         ' The last argument is True only when limit 5840 is non-zero.
-        Helpers.AppContext.miTamaño.CambiarTamaño(Me, Me.Width, Me.Height, iAnchoForm, iAltoForm, Helpers.FeatureFlags.GetLimit(5840) <> 0)
+        Helpers.AppContext.cambiarTamañoForm.CambiarTamaño(Me, Me.Width, Me.Height, iAnchoForm, iAltoForm, Helpers.FeatureFlags.GetLimit(5840) <> 0)
         ' Both fields are overwritten with the size the form actually has after resizing, so
         ' later code sees the adjusted size, not the target.
         iAnchoForm = Me.Width
@@ -120,8 +120,8 @@ Partial Public Class frmAltaServPromoDescuento
         If Helpers.AppContext.Idioma <> Helpers.ResourceStrings.GetString(149) Then
             ' A new Idiomas instance is created on every call and replaces the shared one in
             ' AppContext.
-            Helpers.AppContext.Idiomas = New Idiomas()
-            Helpers.AppContext.Idiomas.TraducirFormulario(Helpers.AppContext.cn, Me)
+            Helpers.AppContext.Traductor = New Idiomas()
+            Helpers.AppContext.Traductor.TraducirFormulario(Helpers.AppContext.Conexion, Me)
         End If
     End Sub
 

@@ -84,15 +84,15 @@ Partial Public Class frmAltaVale
         InitializeComponent()
 
         ' Must follow InitializeComponent, because colouring walks the controls it creates. This
-        ' replaces the shared AppContext.objColorear, so other code reading it afterwards gets
+        ' replaces the shared AppContext.Colorear, so other code reading it afterwards gets
         ' this screen's instance. The key joins the assembly name, the resource text and the
         ' form's type name.
-        AppContext.objColorear = New Utilidades.Colorear(AppContext.Conexion, AppContext.IdUsuario, AppContext.IdPantalla, StringConcat3.Concat(Reflection.Assembly.GetExecutingAssembly.GetName.Name, My.Resources._frmAltaVales, Me.GetType.ToString))
-        AppContext.objColorear.ColorearFormulario(Me)
+        AppContext.Colorear = New Utilidades.Colorear(AppContext.Conexion, AppContext.Usuario, AppContext.IdPantalla, StringConcat3.Concat(Reflection.Assembly.GetExecutingAssembly.GetName.Name, My.Resources._frmAltaVales, Me.GetType.ToString))
+        AppContext.Colorear.ColorearFormulario(Me)
 
         ' iancho and ialto are passed in here before the form is resized.
-        AppContext.objEstilos.ObtenerDimensiones(iancho, ialto)
-        AppContext.objEstilos.CambiarTamaño(Me, Me.Width, Me.Height, iancho, ialto, FeatureFlags.GetLimit(10996) <> 0)
+        AppContext.cambiarTamañoForm.ObtenerDimensiones(iancho, ialto)
+        AppContext.cambiarTamañoForm.CambiarTamaño(Me, Me.Width, Me.Height, iancho, ialto, FeatureFlags.GetLimit(10996) <> 0)
 
         ' From here on iancho and ialto hold the form's own size after resizing, not the values
         ' used for the resize.
@@ -110,8 +110,8 @@ Partial Public Class frmAltaVale
         If AppContext.Usuario <> "ADMINISTRADOR" Then
             ' A new Idiomas replaces the shared AppContext instance each time a non-administrator
             ' opens this form.
-            AppContext.objIdiomas = New Utilidades.Idiomas
-            AppContext.objIdiomas.TraducirFormulario(AppContext.Conexion, Me)
+            AppContext.Traductor = New Utilidades.Idiomas
+            AppContext.Traductor.TraducirFormulario(AppContext.Conexion, Me)
         End If
     End Sub
 

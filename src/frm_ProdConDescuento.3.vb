@@ -49,7 +49,8 @@ Partial Public Class frm_ProdConDescuento
 
         Next
 
-        frModificar.Visible = 0
+        ' The modify panel shows in place of the buttons, until Cancel hides it.
+        frModificar.Visible = 1
         frModificar.Top = Label12.Top
         ' Centres the panel in frHijo, e.g. width 800 and panel 300 give Left 250.
         frModificar.Left = frHijo.Width / 2 - frModificar.Width / 2

@@ -74,18 +74,18 @@ Partial Public Class frm_ProdConDescuento
     Public Overloads Sub lanzarPrincipal()
 
 
-        ' Runs before oDimensiones is used below.
+        ' Runs before cambiarTamañoForm is used below.
         CargarDimensiones()
 
         'cargamos el tamaño del form y de los objetos
-        oColorear = New Colorear(conector, usua, tema, Reflection.Assembly.GetExecutingAssembly().GetName().Name & "" & Me.GetType().ToString())
-        oColorear.ColorearFormulario(Me)
+        AppContext.Colorear = New Colorear(Conexion, Usuario, tema, Reflection.Assembly.GetExecutingAssembly().GetName().Name & "" & Me.GetType().ToString())
+        AppContext.Colorear.ColorearFormulario(Me)
 
 
-        oDimensiones.ObtenerDimensiones(_extraIntA, _extraIntB)
-        oDimensiones.CambiarTamaño(Me, MyBase.Width, MyBase.Height, _extraIntA, _extraIntB, varConfiguracion)
+        cambiarTamañoForm.ObtenerDimensiones(_extraIntA, _extraIntB)
+        cambiarTamañoForm.CambiarTamaño(Me, MyBase.Width, MyBase.Height, _extraIntA, _extraIntB, varConfiguracion)
 
-        ' After resizing, the values read from oDimensiones are replaced by the form's resulting
+        ' After resizing, the values read from cambiarTamañoForm are replaced by the form's resulting
         ' size.
         _extraIntA = MyBase.Width
         _extraIntB = MyBase.Height
@@ -106,9 +106,9 @@ Partial Public Class frm_ProdConDescuento
 
         ' Any language code other than "ESP" triggers translation, so Spanish is the untranslated
         ' default.
-        If (idiom <> "ESP") Then
-            miIdioma = New Idiomas()
-            miIdioma.TraducirFormulario(conector, Me)
+        If (Idioma <> "ESP") Then
+            Traductor = New Idiomas()
+            Traductor.TraducirFormulario(Conexion, Me)
 
         End If
 

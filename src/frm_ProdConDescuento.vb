@@ -128,5 +128,7 @@ Partial Class frm_ProdConDescuento
         ' Load fires after the constructor, so the layout is applied once the panel visibility and
         ' the promotion-kind settings are already in place.
         Helpers.AppContext.ApplyLayout(Frame4)
+        ' The list of the type is filled from the store just made.
+        CargarGrids()
     End Sub
 End Class

@@ -122,7 +122,7 @@ Partial Public Class frm_ServConDescuento
 
         lanzarColoreado()
         ' A new Colorear is created on every call and replaces the shared instance in AppContext.
-        AppContext.colorear = New Colorear(conec, nombreModulo, Reflection.Assembly.GetExecutingAssembly().GetName().Name)
+        AppContext.colorear = New Colorear(Conexion, nombreModulo, Reflection.Assembly.GetExecutingAssembly().GetName().Name)
         AppContext.colorear.ColorearFormulario(Me)
 
         AppContext.cambiarTamañoForm.ObtenerDimensiones(alto, ancho)
@@ -141,7 +141,7 @@ Partial Public Class frm_ServConDescuento
         If (conf_TipoPresentacion = gbl_NoSeTraduce) Then Return
         ' A new Idiomas replaces the shared translator each time a form is translated.
         AppContext.Traductor = New Idiomas()
-        AppContext.Traductor.TraducirFormulario(conec, Me)
+        AppContext.Traductor.TraducirFormulario(Conexion, Me)
 
     End Sub
 End Class
