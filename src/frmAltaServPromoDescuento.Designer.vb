@@ -3,16 +3,12 @@ Partial Public Class frmAltaServPromoDescuento
     ''' <summary>Runs after lanzarPrincipal; keeps the size that it gave the form.</summary>
     Private Sub InitializeComponent()
         Me.fr_cabecera = New System.Windows.Forms.Panel()
-        Me.lblTitulo = New System.Windows.Forms.Label()
         Me.Frame4 = New System.Windows.Forms.Panel()
         Me.cmdAceptarDescuento = New System.Windows.Forms.Button()
         '
-        Me.fr_cabecera.Controls.AddRange(New Control() {Me.lblTitulo, Me.Frame4})
+        Me.fr_cabecera.Controls.AddRange(New Control() {Me.Frame4})
         Me.fr_cabecera.Dock = System.Windows.Forms.DockStyle.Top
         Me.fr_cabecera.Height = 50
-        Me.lblTitulo.Location = New System.Drawing.Point(12, 15)
-        Me.lblTitulo.AutoSize = True
-        Me.lblTitulo.Text = "Descuentos de servicios"
         Me.Frame4.Size = New System.Drawing.Size(120, 50)
         Me.cmdAceptarDescuento.Location = New System.Drawing.Point(12, 62)
         Me.cmdAceptarDescuento.Size = New System.Drawing.Size(100, 28)
