@@ -1,5 +1,3 @@
-Imports Helpers
-
 Partial Public Class FrmAltaPromoDescuento
 
     Friend WithEvents cmdAceptarDescuento As System.Windows.Forms.Button
@@ -38,9 +36,9 @@ Partial Public Class FrmAltaPromoDescuento
     ''' </summary>
     Private Sub guardarProveedores()
         For Each row As DataGridViewRow In gridSeleccionados.Rows
-            AppContext.LocalStore.Delete_BD_Local(ResourceStrings.GetString(6580), AppContext.DetailTable, AppContext.KeyColumn, "Codigo = '" & EscaparSql(row.Cells("Codigo").Value) & "'")
+            Helpers.AppContext.LocalStore.Delete_BD_Local(Helpers.ResourceStrings.GetString(6580), Helpers.AppContext.DetailTable, Helpers.AppContext.KeyColumn, "Codigo = '" & EscaparSql(row.Cells("Codigo").Value) & "'")
             If row.Cells("stock_origen").Value > 0 Then
-                AppContext.LocalStore.Insert_BD_Local(ResourceStrings.GetString(6580), ResourceStrings.GetString(6690) & EscaparSql(row.Cells("Codigo").Value) & ResourceStrings.GetString(6715) & ResourceStrings.GetString(6737) & EscaparSql(row.Cells("stock_origen").Value) & ResourceStrings.GetString(6715) & ResourceStrings.GetString(6758) & dtpDesde.Value.ToShortDateString & ResourceStrings.GetString(6715) & ResourceStrings.GetString(6771) & dtpHasta.Value.ToShortDateString & ResourceStrings.GetString(6715) & ResourceStrings.GetString(6784), AppContext.DetailTable, AppContext.KeyColumn, "")
+                Helpers.AppContext.LocalStore.Insert_BD_Local(Helpers.ResourceStrings.GetString(6580), Helpers.ResourceStrings.GetString(6690) & EscaparSql(row.Cells("Codigo").Value) & Helpers.ResourceStrings.GetString(6715) & Helpers.ResourceStrings.GetString(6737) & EscaparSql(row.Cells("stock_origen").Value) & Helpers.ResourceStrings.GetString(6715) & Helpers.ResourceStrings.GetString(6758) & dtpDesde.Value.ToShortDateString & Helpers.ResourceStrings.GetString(6715) & Helpers.ResourceStrings.GetString(6771) & dtpHasta.Value.ToShortDateString & Helpers.ResourceStrings.GetString(6715) & Helpers.ResourceStrings.GetString(6784), Helpers.AppContext.DetailTable, Helpers.AppContext.KeyColumn, "")
             End If
         Next
     End Sub

@@ -1,5 +1,3 @@
-Imports Helpers
-
 Partial Public Class frm_ProdConDescuento
 
     Friend Enum TiposPromocion
@@ -16,12 +14,12 @@ Partial Public Class frm_ProdConDescuento
 
     ''' <summary>Reads the user's permissions and shows the grid of the current type.</summary>
     Private Sub ConfigurarSegunTipo()
-        permEliminarPrDe = AppContext.AllowedCodes.Contains("Eliminar Promociones de Descuento")
-        permModificarPrDe = AppContext.AllowedCodes.Contains("Modificar Promociones de Descuento")
-        permEliminarPrRe = AppContext.AllowedCodes.Contains("Eliminar Promociones de Regalo")
-        permEliminarPrVa = AppContext.AllowedCodes.Contains("Eliminar Vales")
-        permEliminarPrPd = AppContext.AllowedCodes.Contains("Eliminar Promociones de Productos")
-        permEliminarPrCo = AppContext.AllowedCodes.Contains("Eliminar Promociones Combinadas")
+        permEliminarPrDe = Helpers.AppContext.AllowedCodes.Contains("Eliminar Promociones de Descuento")
+        permModificarPrDe = Helpers.AppContext.AllowedCodes.Contains("Modificar Promociones de Descuento")
+        permEliminarPrRe = Helpers.AppContext.AllowedCodes.Contains("Eliminar Promociones de Regalo")
+        permEliminarPrVa = Helpers.AppContext.AllowedCodes.Contains("Eliminar Vales")
+        permEliminarPrPd = Helpers.AppContext.AllowedCodes.Contains("Eliminar Promociones de Productos")
+        permEliminarPrCo = Helpers.AppContext.AllowedCodes.Contains("Eliminar Promociones Combinadas")
         gridTipo = MostrarGridDelTipo(_actionMode, gridPromosDescuentos, gridPromosRegalos, gridVales)
     End Sub
 
@@ -54,7 +52,7 @@ Partial Public Class frm_ProdConDescuento
 
     ''' <summary>Adds to grid the current customer's lines of type tipo after those it shows.</summary>
     Friend Shared Sub CargarLineas(ByVal grid As DataGridView, ByVal tipo As Integer)
-        Dim lineas As DataTable = AppContext.LocalStore.Select_BD_Local("SELECT * FROM " & gc_Tabla_LineasAlbaran & " WHERE txtCodigoCliente = @p0 AND tipoPromocion = @p1 LIMIT -1 OFFSET @p2", CLng(txtCodigoCliente), tipo, grid.Rows.Count)
+        Dim lineas As DataTable = Helpers.AppContext.LocalStore.Select_BD_Local("SELECT * FROM " & Helpers.ClsGlobalModulos.gc_Tabla_LineasAlbaran & " WHERE txtCodigoCliente = @p0 AND tipoPromocion = @p1 LIMIT -1 OFFSET @p2", CLng(Helpers.ClsGlobalModulos.txtCodigoCliente), tipo, grid.Rows.Count)
         For Each linea As DataRow In lineas.Rows
             Dim fila As DataGridViewRow = grid.Rows(grid.Rows.Add())
             For Each columna As DataGridViewColumn In grid.Columns

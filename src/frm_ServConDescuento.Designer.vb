@@ -1,5 +1,3 @@
-Imports Helpers
-
 Partial Public Class frm_ServConDescuento
 
     ''' <summary>The grid of tipoPromo.</summary>
@@ -36,7 +34,7 @@ Partial Public Class frm_ServConDescuento
 
     ''' <summary>Names the module that the colouring right after it takes.</summary>
     Private Sub lanzarColoreado()
-        nombreModulo = Me.GetType().Name
+        Helpers.AppContext.nombreModulo = Me.GetType().Name
     End Sub
 
     ''' <summary>Sets the screen up for tipoPromo: shows the grid of its type.</summary>
@@ -45,8 +43,8 @@ Partial Public Class frm_ServConDescuento
     End Sub
 
     Private Sub frm_ServConDescuento_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        AppContext.LocalStore = New Utilidades.ConexionBD(AppContext.ConnectionString)
-        AppContext.ApplyLayout(Frame4)
+        Helpers.AppContext.LocalStore = New Utilidades.ConexionBD(Helpers.AppContext.ConnectionString)
+        Helpers.AppContext.ApplyLayout(Frame4)
         frm_ProdConDescuento.CargarLineas(gridTipo, tipoPromo)
     End Sub
 

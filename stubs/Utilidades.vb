@@ -1,8 +1,6 @@
 ' Stand-in for the outside library Utilidades: the local database store, the colourer and the
 ' translator, working on the local SQLite database (tables Colores and Traducciones of
 ' src/Esquema.sql). Only the members that the screens call.
-Imports Mono.Data.Sqlite
-
 Namespace Utilidades
 
     Friend Module Sql

@@ -1,5 +1,3 @@
-Imports Mono.Data.Sqlite
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>A new local database from the shipped schema, with Helpers.AppContext filled as the host does.</summary>

@@ -1,5 +1,3 @@
-Imports Promociones
-
 ''' <summary>Saving a discount promotion. The store's table and insert text are hidden ([6580]).</summary>
 Public Class FrmAltaPromoDescuentoTests
 

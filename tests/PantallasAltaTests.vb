@@ -1,5 +1,3 @@
-Imports Promociones
-
 ''' <summary>The four entry screens open in the user's colours, size and language.</summary>
 Public Class PantallasAltaTests
 

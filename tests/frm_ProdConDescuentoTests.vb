@@ -1,17 +1,15 @@
-Imports Promociones
-
 ''' <summary>The list of one type of promotions of the current customer (1).</summary>
 Public Class frm_ProdConDescuentoTests
 
     Private ReadOnly permisos() As String = {"Eliminar Promociones de Descuento", "Modificar Promociones de Descuento", "Eliminar Promociones de Regalo", "Eliminar Vales", "Eliminar Promociones de Productos", "Eliminar Promociones Combinadas"}
 
     ''' <summary>
-    ''' Product 10's line L1 and its discount line L1DTO5 (quantity -1), a line of another label,
+    ''' Product 10's line L1 and its discount line L1DTO5 (quantity 0), a line of another label,
     ''' and customer 2's line, all of type tipo; a discount line of customer 1 of type 1.
     ''' </summary>
     Private Function Abrir(ByVal tipo As Integer, ByVal ParamArray codigos() As String) As frm_ProdConDescuento
         BaseLocal.Nueva(String.Format("INSERT INTO LineasAlbaran (txtCodigoCliente, intCodigoArticulo, txtCodigoLabel, txtCodigoArticulo, CantidadUnidades, tipoPromocion) VALUES " &
-            "(1, 10, 'L1', 'A10', 1, {0}), (1, 10, 'L1DTO5', 'A10', -1, {0}), (1, 10, 'L2DTO', 'A10', 1, {0}), (2, 10, 'L1', 'A10', 1, {0}), (1, 11, 'L9', 'A11', 1, {1})", tipo, If(tipo = 1, 0, 1)),
+            "(1, 10, 'L1', 'A10', 1, {0}), (1, 10, 'L1DTO5', 'A10', 0, {0}), (1, 10, 'L2DTO', 'A10', 1, {0}), (2, 10, 'L1', 'A10', 1, {0}), (1, 11, 'L9', 'A11', 1, {1})", tipo, If(tipo = 1, 0, 1)),
             "INSERT INTO Colores VALUES ('PromocionesPromociones.frm_ProdConDescuento', '#112233')",
             "INSERT INTO Traducciones VALUES ('Salir', 'Exit')")
         Helpers.AppContext.AllowedCodes.AddRange(codigos)

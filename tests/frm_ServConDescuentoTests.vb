@@ -1,5 +1,3 @@
-Imports Promociones
-
 ''' <summary>The list of one type of service promotions of the current customer (1).</summary>
 Public Class frm_ServConDescuentoTests
 
