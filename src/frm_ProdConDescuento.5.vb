@@ -62,11 +62,10 @@ Partial Public Class frm_ProdConDescuento
     End Sub
 
     ''' <summary>
-    ''' After each tick: once the load is complete (no reload pending), stops the timer, says how
-    ''' many were loaded and applies the permissions to the rows.
+    ''' After each tick: CargarGrids has loaded the list whole before starting the timer, so the
+    ''' load is complete; stops the timer, says how many were loaded and applies the permissions.
     ''' </summary>
     Private Sub comprobarCargaCompleta()
-        If _configIntB = -1 OrElse _configIntC = -1 Then Return
         tmrIdiomas.Stop()
         lblCargados.Text = _configIntB & " cargados"
         ApplyStateVisibility(Me, EventArgs.Empty)
