@@ -1,6 +1,6 @@
 Partial Public Class frmAltaServPromoDescuento
 
-    ''' <summary>Runs after lanzarPrincipal; keeps the size that it gave the form.</summary>
+    ''' <summary>Creates the controls on the design size that lanzarPrincipal then scales.</summary>
     Private Sub InitializeComponent()
         Me.fr_cabecera = New System.Windows.Forms.Panel()
         Me.Frame4 = New System.Windows.Forms.Panel()
@@ -13,6 +13,7 @@ Partial Public Class frmAltaServPromoDescuento
         Me.cmdAceptarDescuento.Location = New System.Drawing.Point(12, 62)
         Me.cmdAceptarDescuento.Size = New System.Drawing.Size(100, 28)
         Me.cmdAceptarDescuento.Text = "Aceptar"
+        Me.ClientSize = New System.Drawing.Size(800, 600)
         Me.Controls.AddRange(New Control() {Me.fr_cabecera, Me.cmdAceptarDescuento})
     End Sub
 
@@ -23,7 +24,7 @@ Partial Public Class frmAltaServPromoDescuento
 
     ''' <summary>
     ''' Gives the window its caption in the program's language before the translation that
-    ''' follows; the controls don't exist yet.
+    ''' follows.
     ''' </summary>
     Private Sub AplicarIdioma()
         Me.Text = "Descuentos de servicios"

@@ -77,12 +77,11 @@ Partial Public Class frmAltaServPromoDescuento
 
     Public Sub New()
 
-        ' This runs before InitializeComponent, so every control field on the form is still
-        ' Nothing while colouring, resizing and translation run. Anything added there that
-        ' touches a control needs to move after InitializeComponent.
-        lanzarPrincipal()
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
+        ' Colouring, resizing and translation need the controls that InitializeComponent creates,
+        ' so this call must come after it.
+        lanzarPrincipal()
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
 
         ' Configurar propiedades de seguridad

@@ -19,6 +19,7 @@ Public Class PantallasAltaTests
     <InlineData("FrmAltaPromoRegalo", "Promociones[146]Promociones.FrmAltaPromoRegalo", "Promociones de regalo")>
     <InlineData("FrmAltaServPromoRegalo", "Promociones[146]Promociones.FrmAltaServPromoRegalo", "Regalos de servicios")>
     <InlineData("frmAltaServPromoDescuento", "Promociones[146]Promociones.frmAltaServPromoDescuento", "Descuentos de servicios")>
+    <InlineData("frmAltaServPromoDescuento", "Promociones[146]Promociones.frmAltaServPromoDescuento", "Aceptar")>
     <InlineData("frmAltaVale", "PromocionesfrmAltaValesPromociones.frmAltaVale", "Vales")>
     Public Sub OpensPaintedAndTranslated(ByVal pantalla As String, ByVal clave As String, ByVal texto As String)
         Using formulario As Form = Abrir(pantalla, clave, texto, "ENG", "CAJERO")
