@@ -115,7 +115,7 @@ Partial Public Class FrmAltaServPromoRegalo
         ' This replaces the shared Colorear in AppContext, so each window built this way resets it
         ' for the whole program. Its key joins the assembly name, resource string 146 and this
         ' form's full type name, so each form type gets its own key.
-        Helpers.AppContext.Colorear = New Utilidades.Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.Colores, Helpers.AppContext.Img, Helpers.StringConcat3.Concat(System.Reflection.Assembly.GetExecutingAssembly().GetName().Name, Helpers.ResourceStrings.GetString(146), Me.GetType.ToString))
+        Helpers.AppContext.Colorear = New Utilidades.Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.Colores, Helpers.AppContext.Img, String.Concat(System.Reflection.Assembly.GetExecutingAssembly().GetName().Name, Helpers.ResourceStrings.GetString(146), Me.GetType.ToString))
         Helpers.AppContext.Colorear.ColorearFormulario(Me)
         ' The fields hold whatever ObtenerDimensiones leaves in them, and they are passed straight
         ' to the resize call below.

@@ -32,12 +32,6 @@ Namespace Global.Helpers
         End Sub
     End Module
 
-    Public Module StringConcat3
-        Public Function Concat(ByVal a As String, ByVal b As String, ByVal c As String) As String
-            Return a & b & c
-        End Function
-    End Module
-
     Public Module ClsGlobalModulos
         Public Const gc_Tabla_LineasAlbaran As String = "LineasAlbaran"
         ''' <summary>The presentation setting, and its value that means "not translated".</summary>

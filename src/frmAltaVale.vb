@@ -87,7 +87,7 @@ Partial Public Class frmAltaVale
         ' replaces the shared AppContext.Colorear, so other code reading it afterwards gets
         ' this screen's instance. The key joins the assembly name, the resource text and the
         ' form's type name.
-        AppContext.Colorear = New Utilidades.Colorear(AppContext.Conexion, AppContext.Usuario, AppContext.IdPantalla, StringConcat3.Concat(Reflection.Assembly.GetExecutingAssembly.GetName.Name, My.Resources._frmAltaVales, Me.GetType.ToString))
+        AppContext.Colorear = New Utilidades.Colorear(AppContext.Conexion, AppContext.Usuario, AppContext.IdPantalla, String.Concat(Reflection.Assembly.GetExecutingAssembly.GetName.Name, My.Resources._frmAltaVales, Me.GetType.ToString))
         AppContext.Colorear.ColorearFormulario(Me)
 
         ' iancho and ialto are passed in here before the form is resized.
