@@ -4,14 +4,14 @@ Partial Public Class frm_ProdConDescuento
 
     ''' <summary>
     ''' Asks for confirmation, then deletes the delivery-note lines for each marked row of the list
-    ''' selected by _actionMode. Modes other than 0, 1, 2, 3 and 6 delete nothing but still reset
+    ''' selected by _tipoPromocion. Types other than 0, 1, 2, 3 and 6 delete nothing but still reset
     ''' and reload.
     ''' </summary>
     Private Sub ConfirmAndDeleteRows(sender As System.Object, e As System.EventArgs)
         ' Answering No skips both the deletions and the reset and reload.
         Select Case MsgBox("Va a borrar los registros marcados", MsgBoxStyle.YesNo, "Borrar registros marcados")
             Case MsgBoxResult.Yes
-                Select Case _actionMode
+                Select Case _tipoPromocion
                     Case 0
                         For Each fila As DataGridViewRow In gridPromosDescuentos.Rows
                             If fila.Cells(colMarcada).Value = True Then
@@ -65,8 +65,8 @@ Partial Public Class frm_ProdConDescuento
                 End Select
                 ' Runs only after Yes, once every delete has been issued, so CargarGrids reloads
                 ' from the updated table.
-                _configIntC = -1
-                _configIntB = -1
+                _totalLineas = -1
+                _cargados = -1
                 CargarGrids()
         End Select
     End Sub

@@ -20,7 +20,7 @@ Partial Public Class frm_ProdConDescuento
         permEliminarPrVa = Helpers.AppContext.AllowedCodes.Contains("Eliminar Vales")
         permEliminarPrPd = Helpers.AppContext.AllowedCodes.Contains("Eliminar Promociones de Productos")
         permEliminarPrCo = Helpers.AppContext.AllowedCodes.Contains("Eliminar Promociones Combinadas")
-        gridTipo = MostrarGridDelTipo(_actionMode, gridPromosDescuentos, gridPromosRegalos, gridVales)
+        gridTipo = MostrarGridDelTipo(_tipoPromocion, gridPromosDescuentos, gridPromosRegalos, gridVales)
     End Sub
 
     ''' <summary>
@@ -39,14 +39,14 @@ Partial Public Class frm_ProdConDescuento
 
     ''' <summary>
     ''' Loads the current customer's lines of the current type after those the grid shows; -1 in
-    ''' _configIntB or _configIntC reloads from the start. Both then hold the lines loaded, and the
+    ''' _cargados or _totalLineas reloads from the start. Both then hold the lines loaded, and the
     ''' timer checks the load.
     ''' </summary>
     Private Sub CargarGrids()
-        If _configIntB = -1 OrElse _configIntC = -1 Then gridTipo.Rows.Clear()
-        CargarLineas(gridTipo, _actionMode)
-        _configIntB = gridTipo.Rows.Count
-        _configIntC = _configIntB
+        If _cargados = -1 OrElse _totalLineas = -1 Then gridTipo.Rows.Clear()
+        CargarLineas(gridTipo, _tipoPromocion)
+        _cargados = gridTipo.Rows.Count
+        _totalLineas = _cargados
         tmrIdiomas.Start()
     End Sub
 
@@ -67,7 +67,7 @@ Partial Public Class frm_ProdConDescuento
     ''' </summary>
     Private Sub comprobarCargaCompleta()
         tmrIdiomas.Stop()
-        lblCargados.Text = _configIntB & " cargados"
+        lblCargados.Text = _cargados & " cargados"
         ApplyStateVisibility(Me, EventArgs.Empty)
     End Sub
 

@@ -10,11 +10,11 @@ Partial Public Class frm_ProdConDescuento
 
     Private Sub ApplyStateVisibility(sender As Object, e As EventArgs)
         ' A mode matching no case leaves both buttons and all grids unchanged.
-        Select Case _actionMode
+        Select Case _tipoPromocion
             Case TiposPromocion.descuentos
-                Dim lFilaB As DataGridViewRow
-                For Each lFilaB In gridPromosDescuentos.Rows
-                    lFilaB.Cells(ColPromosDescuento_ID.Index).Value = (permEliminarPrDe)
+                Dim lFila As DataGridViewRow
+                For Each lFila In gridPromosDescuentos.Rows
+                    lFila.Cells(ColPromosDescuento_ID.Index).Value = (permEliminarPrDe)
                 Next
 
                 ' Only this mode sets cmdModificar's visibility; every other mode leaves it as it
@@ -59,9 +59,9 @@ Partial Public Class frm_ProdConDescuento
     '***************************************
     Private Sub OnTick(sender As Object, e As EventArgs)
         'cada vez que se ejecute el bucle incrementa el contador una unidad
-        _configIntA += 1
+        _contadorTicks += 1
         ' Set on every tick, so it stays True once the first tick has run.
-        _configFlagA = True
+        _tickEjecutado = True
 
         comprobarCargaCompleta()
     End Sub
@@ -82,13 +82,13 @@ Partial Public Class frm_ProdConDescuento
         AppContext.Colorear.ColorearFormulario(Me)
 
 
-        cambiarTamañoForm.ObtenerDimensiones(_extraIntA, _extraIntB)
-        cambiarTamañoForm.CambiarTamaño(Me, MyBase.Width, MyBase.Height, _extraIntA, _extraIntB, varConfiguracion)
+        cambiarTamañoForm.ObtenerDimensiones(_ancho, _alto)
+        cambiarTamañoForm.CambiarTamaño(Me, MyBase.Width, MyBase.Height, _ancho, _alto, varConfiguracion)
 
         ' After resizing, the values read from cambiarTamañoForm are replaced by the form's resulting
         ' size.
-        _extraIntA = MyBase.Width
-        _extraIntB = MyBase.Height
+        _ancho = MyBase.Width
+        _alto = MyBase.Height
 
         ' Runs last, so it acts on the controls after they are coloured and resized.
         ApplyTranslation()

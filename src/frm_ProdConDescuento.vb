@@ -6,13 +6,13 @@ Partial Class frm_ProdConDescuento
     ''' The three limits and the flag are read once in the constructor and not assigned again here,
     ''' so a settings change takes effect only for windows opened afterwards.
     ''' </summary>
-    Private _configIntA As Integer
-    Private _configIntB As Integer
-    Private _configIntC As Integer
-    Private _configFlagA As Boolean
-    Private _extraIntA As Integer
-    Private _extraIntB As Integer
-    Private _actionMode As Integer
+    Private _contadorTicks As Integer
+    Private _cargados As Integer
+    Private _totalLineas As Integer
+    Private _tickEjecutado As Boolean
+    Private _ancho As Integer
+    Private _alto As Integer
+    Private _tipoPromocion As Integer
     Private _components As System.ComponentModel.IContainer
     Friend WithEvents tmrIdiomas As System.Windows.Forms.Timer
     Friend WithEvents LblInfo_Zoom3 As System.Windows.Forms.Label
@@ -96,11 +96,11 @@ Partial Class frm_ProdConDescuento
     ''' lblTitulo. The steps below run in a fixed order.
     ''' </summary>
     Public Sub New(ByVal _tipo As Integer, ByVal titulo As String)
-        _configIntA = Helpers.FeatureFlags.GetLimit(20400)
-        _configIntB = Helpers.FeatureFlags.GetLimit(20404)
-        _configIntC = Helpers.FeatureFlags.GetLimit(20408)
+        _contadorTicks = Helpers.FeatureFlags.GetLimit(20400)
+        _cargados = Helpers.FeatureFlags.GetLimit(20404)
+        _totalLineas = Helpers.FeatureFlags.GetLimit(20408)
         ' Any nonzero limit turns the flag on, so a negative value enables it too.
-        _configFlagA = Helpers.FeatureFlags.GetLimit(20412) <> 0
+        _tickEjecutado = Helpers.FeatureFlags.GetLimit(20412) <> 0
         ' Must run before the panel lines below. The control fields have no initializers, so
         ' frHijo and fr_botones are Nothing until something assigns them.
         lanzarPrincipal()
@@ -110,7 +110,7 @@ Partial Class frm_ProdConDescuento
         fr_botones.Visible = Helpers.FeatureFlags.GetLimit(20420) <> 0
         ' Assigned before ConfigurarSegunTipo so that any reading of it there gets _tipo instead
         ' of the Integer default 0.
-        _actionMode = _tipo
+        _tipoPromocion = _tipo
         ConfigurarSegunTipo()
         ' Set last, so the caller's title replaces any text ConfigurarSegunTipo may have put in
         ' lblTitulo.
