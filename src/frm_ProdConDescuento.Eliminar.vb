@@ -12,7 +12,7 @@ Partial Public Class frm_ProdConDescuento
         Select Case MsgBox("Va a borrar los registros marcados", MsgBoxStyle.YesNo, "Borrar registros marcados")
             Case MsgBoxResult.Yes
                 Select Case _tipoPromocion
-                    Case 0
+                    Case TiposPromocion.descuentos
                         For Each fila As DataGridViewRow In gridPromosDescuentos.Rows
                             If fila.Cells(colMarcada).Value = True Then
                                 ' With any of these codes, deletion for a permitted product is
@@ -34,7 +34,7 @@ Partial Public Class frm_ProdConDescuento
                                 End If
                             End If
                         Next
-                    Case 1
+                    Case TiposPromocion.regalos
                         For Each fila As DataGridViewRow In gridPromosRegalos.Rows
                             If fila.Cells(colRMarcada).Value = True Then
                                 ' Removes every line of the product for this customer, whatever
@@ -42,7 +42,7 @@ Partial Public Class frm_ProdConDescuento
                                 AppContext.LocalStore.Delete_BD_Local(gc_Tabla_LineasAlbaran, AppContext.DetailTable, AppContext.KeyColumn, "txtCodigoCliente= " & CLng(txtCodigoCliente) & " and intCodigoArticulo=" & CLng(fila.Cells(colRCodProducto).Value))
                             End If
                         Next
-                    Case 2
+                    Case TiposPromocion.vales
                         For Each fila As DataGridViewRow In gridVales.Rows
                             If fila.Cells(colVMarcada).Value = True Then
                                 ' Label and article code are prefix matches, and the product id
@@ -50,13 +50,13 @@ Partial Public Class frm_ProdConDescuento
                                 AppContext.LocalStore.Delete_BD_Local(gc_Tabla_LineasAlbaran, AppContext.DetailTable, AppContext.KeyColumn, "txtCodigoCliente= " & CLng(txtCodigoCliente) & " and txtCodigoLabel Like '" & Replace(fila.Cells(colVCodLabel).Value.ToString, Chr(39), "''") & "%' and txtCodigoArticulo Like '" & Replace(fila.Cells(colVCodArticulo).Value.ToString, Chr(39), "''") & "%' and intCodigoArticulo=" & CLng(fila.Cells(colVCodProducto).Value))
                             End If
                         Next
-                    Case 3
+                    Case TiposPromocion.Productos
                         For Each fila As DataGridViewRow In gridPromosDescuentos.Rows
                             If fila.Cells(colMarcada).Value = True Then
                                 AppContext.LocalStore.Delete_BD_Local(gc_Tabla_LineasAlbaran, AppContext.DetailTable, AppContext.KeyColumn, "txtCodigoCliente= " & CLng(txtCodigoCliente) & " and intCodigoArticulo=" & CLng(fila.Cells(colCodProducto).Value))
                             End If
                         Next
-                    Case 6
+                    Case TiposPromocion.Combinados
                         For Each fila As DataGridViewRow In gridPromosDescuentos.Rows
                             If fila.Cells(colMarcada).Value = True Then
                                 AppContext.LocalStore.Delete_BD_Local(gc_Tabla_LineasAlbaran, AppContext.DetailTable, AppContext.KeyColumn, "txtCodigoCliente= " & CLng(txtCodigoCliente) & " and intCodigoArticulo=" & CLng(fila.Cells(colCodProducto).Value))
