@@ -113,7 +113,7 @@ Partial Public Class FrmAltaPromoRegalo
         Tamaños()
         ' The settings key joins the assembly name, resource string 146 and the full type name, so
         ' colour settings are looked up per form class.
-        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.tag, Helpers.AppContext.usuario, String.Concat(Reflection.Assembly.GetExecutingAssembly.GetName().Name, Helpers.ResourceStrings.GetString(146), Me.GetType.ToString))
+        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.tag, Helpers.AppContext.Usuario, String.Concat(Reflection.Assembly.GetExecutingAssembly.GetName().Name, Helpers.ResourceStrings.GetString(146), Me.GetType.ToString))
         Helpers.AppContext.Colorear.ColorearFormulario(Me)
         Helpers.AppContext.cambiarTamañoForm.ObtenerDimensiones(anc_ventana, alt_ventana)
         ' The final argument is true whenever feature limit 3136 is non-zero. The form's current

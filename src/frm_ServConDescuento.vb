@@ -122,15 +122,15 @@ Partial Public Class frm_ServConDescuento
 
         lanzarColoreado()
         ' A new Colorear is created on every call and replaces the shared instance in AppContext.
-        AppContext.colorear = New Colorear(Conexion, nombreModulo, Reflection.Assembly.GetExecutingAssembly().GetName().Name)
-        AppContext.colorear.ColorearFormulario(Me)
+        AppContext.Colorear = New Colorear(Conexion, nombreModulo, Reflection.Assembly.GetExecutingAssembly().GetName().Name)
+        AppContext.Colorear.ColorearFormulario(Me)
 
-        AppContext.cambiarTamañoForm.ObtenerDimensiones(alto, ancho)
-        AppContext.cambiarTamañoForm.CambiarTamaño(Me, Me.Width, Me.Height, alto, ancho, obtenerConfParametro(163))
+        AppContext.cambiarTamañoForm.ObtenerDimensiones(ancho, alto)
+        AppContext.cambiarTamañoForm.CambiarTamaño(Me, Me.Width, Me.Height, ancho, alto, obtenerConfParametro(163))
         ' Any values read by ObtenerDimensiones are replaced here by the form's size after
-        ' resizing: alto takes Width and ancho takes Height.
-        alto = Me.Width
-        ancho = Me.Height
+        ' resizing.
+        ancho = Me.Width
+        alto = Me.Height
         ' Translation runs last, so it works on controls that are already coloured and resized.
         lanzarTraductor()
     End Sub
