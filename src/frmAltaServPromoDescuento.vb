@@ -93,11 +93,10 @@ Partial Public Class frmAltaServPromoDescuento
     Public Sub lanzarPrincipal()
         AplicarIdioma()
 
-        Dim nombre As String = System.Reflection.Assembly.GetExecutingAssembly.GetName.Name
         ' The colour setup is built for the current user, with a key made of the assembly
         ' name, resource string 146 and this form's full type name. Renaming the namespace or
         ' the class changes the key.
-        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.configuracion, Helpers.AppContext.Usuario, nombre & Helpers.ResourceStrings.GetString(146) & Me.GetType.ToString)
+        Helpers.AppContext.Colorear = New Colorear(Helpers.AppContext.Conexion, Helpers.AppContext.configuracion, Helpers.AppContext.Usuario, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & Helpers.ResourceStrings.GetString(146) & Me.GetType.ToString)
         Helpers.AppContext.Colorear.ColorearFormulario(Me)
         ' Whatever iAnchoForm and iAltoForm hold after this call is passed to CambiarTamaño as
         ' the target size.
